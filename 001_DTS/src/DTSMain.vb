@@ -283,15 +283,15 @@ Public Class DTSMain
             If Regex.Match(size, "[Kk]").Success Then
                 ' Kilobytes become whole megabytes: "700 KB" gives 700/1024 = 0.68, which rounds
                 ' to 1 MB. Math.Round rounds halves to even, so "512 KB" gives 0 MB.
-                size = Math.Round(CDec(CDbl(Regex.Match(size.Replace(".", ","), "\d*,?\d*").Value) / 1024), 0).ToString & " MB"
+                size = Math.Round(CDec(Double.Parse(Regex.Match(size.Replace(",", "."), "\d*\.?\d*").Value, Globalization.CultureInfo.InvariantCulture) / 1024), 0).ToString & " MB"
             ElseIf Regex.Match(size, "[Mm]").Success Then
-                ' "." is turned into "," before parsing, so the number is read with "," as its
-                ' decimal mark.
-                size = Math.Round(CDec(Regex.Match(size.Replace(".", ","), "\d*,?\d*").Value), 0).ToString & " MB"
+                ' "," is turned into "." and the number is read in the invariant culture, so either
+                ' is the decimal mark whatever the machine's culture.
+                size = Math.Round(Decimal.Parse(Regex.Match(size.Replace(",", "."), "\d*\.?\d*").Value, Globalization.CultureInfo.InvariantCulture), 0).ToString & " MB"
             ElseIf Regex.Match(size, "[Gg]").Success Then
                 ' Gigabytes are scaled up: "1,5 GB" gives 1.5 * 1024 = 1536 MB. A size with no K,
                 ' M or G is shown as "0 MB".
-                size = Math.Round(CDec(CDbl(Regex.Match(size.Replace(".", ","), "\d*,?\d*").Value) * 1024), 0).ToString & " MB"
+                size = Math.Round(CDec(Double.Parse(Regex.Match(size.Replace(",", "."), "\d*\.?\d*").Value, Globalization.CultureInfo.InvariantCulture) * 1024), 0).ToString & " MB"
             Else
                 size = "0 MB"
             End If
