@@ -133,7 +133,7 @@ Public Class frmMain
                         ' logged as "Failed".
                         If lastname <> "" Then
                             If lastname = "0" Then
-                                lstResults.Items(lstResults.Items.Count - 1).Text = XMLreader.Value
+                                lstResults.Items(lstResults.Items.Count - 1).Text = XMLreader.Value.Replace("%26", "&")
                             Else
                                 lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(lastname)).Text = XMLreader.Value.Replace("%26", "&")
                             End If
