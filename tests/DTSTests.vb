@@ -249,8 +249,6 @@ Public Class DTSTests
     Public Sub TheComparerSortsNumbersLeadingNumbersAndText()
         Dim a As New ListViewItem({"apple", "90 MB", "10", "2"})
         Dim b As New ListViewItem({"Banana", "700 MB", "9", "30"})
-        Dim order = Function(column As Integer, sort As SortOrder) Math.Sign(New ListViewItemComparer(column, sort).Compare(a, b))
-        Assert.Equal({-1, 1, 1, -1, 1, -1, -1, 1}, {order(2, SortOrder.Ascending), order(2, SortOrder.Descending), order(3, SortOrder.Ascending), order(3, SortOrder.Descending),
-                                                      order(1, SortOrder.Ascending), order(1, SortOrder.Descending), order(0, SortOrder.Ascending), order(0, SortOrder.Descending)})
+        Assert.Equal({-1, 1, 1, -1, 1, -1, -1, 1}, Orders(Function(column, sort) New ListViewItemComparer(column, sort), a, b))
     End Sub
 End Class

@@ -104,8 +104,6 @@ Public Class LordaFenTests
     Public Sub TheComparerSortsNumbersLeadingNumbersAndText()
         Dim a As New ListViewItem({"apple", "90 MB", "10", "2"})
         Dim b As New ListViewItem({"Banana", "1.4 GB", "9", "30"})
-        Dim order = Function(column As Integer, sort As SortOrder) Math.Sign(New ListViewItemComparer(column, sort).Compare(a, b))
-        Assert.Equal({-1, 1, 1, -1, -1, 1, -1, 1}, {order(2, SortOrder.Ascending), order(2, SortOrder.Descending), order(3, SortOrder.Ascending), order(3, SortOrder.Descending),
-                                                      order(1, SortOrder.Ascending), order(1, SortOrder.Descending), order(0, SortOrder.Ascending), order(0, SortOrder.Descending)})
+        Assert.Equal({-1, 1, 1, -1, -1, 1, -1, 1}, Orders(Function(column, sort) New ListViewItemComparer(column, sort), a, b))
     End Sub
 End Class

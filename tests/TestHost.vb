@@ -113,6 +113,11 @@ Friend Module TestHost
         GetType(ListView).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {e})
     End Sub
 
+    ''' <summary>The sign of Compare(a, b) for columns 2, 3, 1 and 0, each sorted ascending then descending.</summary>
+    Friend Function Orders(ByVal comparer As Func(Of Integer, SortOrder, Collections.IComparer), ByVal a As ListViewItem, ByVal b As ListViewItem) As Integer()
+        Return {2, 3, 1, 0}.SelectMany(Function(column) {SortOrder.Ascending, SortOrder.Descending}.Select(Function(sort) Math.Sign(comparer(column, sort).Compare(a, b)))).ToArray()
+    End Function
+
     Friend Function Rows(ByVal list As ListView) As String()
         Return list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
     End Function
