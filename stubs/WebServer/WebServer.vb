@@ -32,7 +32,9 @@ Public Module WebServer
         Using client
             Dim stream As NetworkStream = client.GetStream()
             Dim reader As New StreamReader(stream, Encoding.ASCII)
-            Dim requestLine() As String = reader.ReadLine().Split(" "c)
+            Dim first As String = reader.ReadLine()
+            If first Is Nothing Then Return
+            Dim requestLine() As String = first.Split(" "c)
             Dim headers As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             Dim line As String = reader.ReadLine()
             While line <> ""
