@@ -5,6 +5,8 @@ Public Class DTSTests
     Implements IDisposable
 
     Private ReadOnly main As DTSMain
+    ''' <summary>The sample sites' definition, as the wizard's step 3 makes it from one row of their search page.</summary>
+    Private Const Definition As String = "<tr><td>-cat-</td><td><a href=""/details/-id-"">-name-</a></td><td>-size-</td><td>-seed-</td><td>-leech-</td></tr>"
 
     Public Sub New()
         ResetRegistry()
@@ -169,8 +171,7 @@ Public Class DTSTests
         wizard.rtbHTML.Select(wizard.rtbHTML.Text.IndexOf(row), row.Length)
         wizard.btnNext2.PerformClick()
         Assert.Equal(row, wizard.rtbRegex.Text)
-        Dim definition As String = "<tr><td>-cat-</td><td><a href=""/details/-id-"">-name-</a></td><td>-size-</td><td>-seed-</td><td>-leech-</td></tr>"
-        wizard.rtbRegex.Text = definition
+        wizard.rtbRegex.Text = Definition
         wizard.btnNext3.PerformClick()
         Assert.Equal({"Big Buck Bunny 1080p|700 MB|154|12|Movies|101"}, Rows(wizard.lstResults))
         wizard.txtDl.Text = "http://torrents.example/get/<id>"
@@ -180,10 +181,10 @@ Public Class DTSTests
         Run(Sub() wizard.btnSave.PerformClick(), Function() File.Exists(Path.Combine(ServerData, "uploads", "Wizard Site.txt")) AndAlso wizard.IsDisposed)
         Assert.Equal({"Windows Registry Editor Version 5.00", "[HKEY_CURRENT_USER\Software\Dynamic Torrent Searcher\Wizard Site]", """Checked""=""True""",
                       """Name""=""Wizard Site""", """URL""=""http://torrents.example/search.php?q=<query>""", """Type""=""Public""",
-                      """DL""=""http://torrents.example/get/<id>""", """Definition""=""" & definition.Replace("""", "\""") & """"}, File.ReadAllLines("Wizard Site.reg"))
-        Assert.Contains("def: " & definition, File.ReadAllLines(Path.Combine(ServerData, "uploads", "Wizard Site.txt")))
+                      """DL""=""http://torrents.example/get/<id>""", """Definition""=""" & Definition.Replace("""", "\""") & """"}, File.ReadAllLines("Wizard Site.reg"))
+        Assert.Contains("def: " & Definition, File.ReadAllLines(Path.Combine(ServerData, "uploads", "Wizard Site.txt")))
         Assert.Equal(0, RegImport.RegImport.Main({"Wizard Site.reg"}))
-        Assert.Equal(definition, ReadValue("Wizard Site", "Definition"))
+        Assert.Equal(Definition, ReadValue("Wizard Site", "Definition"))
     End Sub
 
     <Fact>
@@ -239,9 +240,8 @@ Public Class DTSTests
 
     <Fact>
     Public Sub REExtractsEachFieldOfAMatch()
-        Dim definition As String = "<tr><td>-cat-</td><td><a href=""/details/-id-"">-name-</a></td><td>-size-</td><td>-seed-</td><td>-leech-</td></tr>"
         Dim match As String = "<tr><td>Movies</td><td><a href=""/details/101"">Big <b>Buck</b> Bunny</a></td><td>700 MB</td><td>154</td><td>12</td></tr>"
-        Assert.Equal({"Movies", "101", "Big Buck Bunny", "700 MB", "154", "12"}, {"-cat-", "-id-", "-name-", "-size-", "-seed-", "-leech-"}.Select(Function(f) CStr(main.RE(match, f, definition))))
+        Assert.Equal({"Movies", "101", "Big Buck Bunny", "700 MB", "154", "12"}, {"-cat-", "-id-", "-name-", "-size-", "-seed-", "-leech-"}.Select(Function(f) CStr(main.RE(match, f, Definition))))
         Assert.ThrowsAny(Of Exception)(Function() main.RE(match, "-cat-", "<tr><td>-name-</td></tr>"))
     End Sub
 

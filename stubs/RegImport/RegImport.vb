@@ -27,8 +27,10 @@ Public Module RegImport
                     key = Registry.CurrentUser.CreateSubKey(keyLine.Groups(1).Value)
                     Console.WriteLine("[HKEY_CURRENT_USER\" & keyLine.Groups(1).Value & "]")
                 ElseIf valueLine.Success AndAlso key IsNot Nothing Then
-                    key.SetValue(Unescape(valueLine.Groups(1).Value), Unescape(valueLine.Groups(2).Value))
-                    Console.WriteLine("  " & Unescape(valueLine.Groups(1).Value) & " = " & Unescape(valueLine.Groups(2).Value))
+                    Dim name As String = Unescape(valueLine.Groups(1).Value)
+                    Dim value As String = Unescape(valueLine.Groups(2).Value)
+                    key.SetValue(name, value)
+                    Console.WriteLine("  " & name & " = " & value)
                 End If
             Next
             If key IsNot Nothing Then key.Close()
