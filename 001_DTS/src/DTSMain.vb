@@ -180,6 +180,11 @@ Public Class DTSMain
         For i = 0 To lstWebsites.Items.Count - 1
             SearchWebsite(lstWebsites.Items(i))
         Next
+        EndSearch()
+    End Sub
+
+    Private Sub EndSearch()
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New MethodInvoker(AddressOf EndSearch)) : Exit Sub
         ' Sorting is offered only after every site has been searched.
         lstResults.HeaderStyle = ColumnHeaderStyle.Clickable
         btnRefresh.Enabled = True
@@ -250,6 +255,8 @@ Public Class DTSMain
 
     Public Sub AddResult(ByVal name As String, ByVal size As String, ByVal seed As String, ByVal leech As String, ByVal cat As String, ByVal web As String, ByVal down As String)
         ' Adds one entry to search results
+        ' The search thread hands the row to the form's thread; Invoke passes an exception back.
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String, String, String, String, String, String, String)(AddressOf AddResult), name, size, seed, leech, cat, web, down) : Exit Sub
         Dim add As Boolean = True
         ' A seed field with no digit is filtered out. A seed that has a digit but is not a plain
         ' number makes CDbl throw, and the caller drops the rest of this site's matches.
@@ -308,6 +315,15 @@ Public Class DTSMain
         End If
     End Sub
 
+    Private Sub AddLog(ByVal text As String)
+        ' Adds one line to the top of the log. A control is changed only on the thread that made
+        ' it, so a worker thread hands the change to the form's thread, as AddResult and EndSearch
+        ' do too. Once the window is closed there is no handle to hand it to, and under Mono
+        ' InvokeRequired stays True, so the change is then made on the worker as before.
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String)(AddressOf AddLog), text) : Exit Sub
+        lstLog.Items.Insert(0, text)
+    End Sub
+
     ''' <summary>
     ''' The site's key is opened by the display name from lstWebsites, so each key name must equal
     ''' its "Name" value.
@@ -349,7 +365,7 @@ Public Class DTSMain
         ' Try downloading the search results
         Try
             ' Display
-            lstLog.Items.Insert(0, "Connecting to " & website & "...")
+            AddLog("Connecting to " & website & "...")
 
             ' Download
             If LoginType = "Public" Then
@@ -361,10 +377,10 @@ Public Class DTSMain
             End If
 
             ' Display
-            lstLog.Items.Insert(0, "Connected!")
-            lstLog.Items.Insert(0, "Processing search results...")
+            AddLog("Connected!")
+            AddLog("Processing search results...")
         Catch ex As Exception
-            lstLog.Items.Insert(0, "Failed!")
+            AddLog("Failed!")
             Exit Sub
         End Try
 
@@ -399,11 +415,11 @@ Public Class DTSMain
             Next
 
             ' Display
-            lstLog.Items.Insert(0, "Done!")
+            AddLog("Done!")
         Catch ex As Exception
             ' A parsing error also logs "Done!", and the matches not yet added from this site are
             ' lost.
-            lstLog.Items.Insert(0, "Done!")
+            AddLog("Done!")
         End Try
     End Sub
 
@@ -444,7 +460,7 @@ Public Class DTSMain
 
     Public Sub DownloadTorrent()
         ' Download torrent
-        lstLog.Items.Insert(0, "Downloading torrent file for " & lstResults.FocusedItem.Text)
+        AddLog("Downloading torrent file for " & lstResults.FocusedItem.Text)
 
         Try
             ' SubItems(6) holds the download link added last in AddResult. It has no column
@@ -493,9 +509,9 @@ Public Class DTSMain
             End While
             smResponse.Close()
             fsFile.Close()
-            lstLog.Items.Insert(0, "Done!")
+            AddLog("Done!")
         Catch ex As Exception
-            lstLog.Items.Insert(0, "Failed!")
+            AddLog("Failed!")
         End Try
     End Sub
 

@@ -166,14 +166,22 @@ Public Class DTSNew
 
     Public Sub Search()
         Try
-            rtbHTML.Text = "Downloading..."
-            rtbHTML.AutoWordSelection = False
+            ShowHTML("Downloading...")
             ' The query is inserted into the URL as typed, without encoding.
-            rtbHTML.Text = DownloadResults(txtURL.Text.Replace("<query>", txtQuery.Text))
+            ShowHTML(DownloadResults(txtURL.Text.Replace("<query>", txtQuery.Text)))
         Catch ex As Exception
-            rtbHTML.Text = ""
+            ShowHTML("")
             MessageBox.Show("Failed to download the results. Please check your settings.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
+    End Sub
+
+    Sub ShowHTML(ByVal html As String)
+        ' The search thread hands the text to the form's thread, which made the box. Once the
+        ' window is closed there is no handle to hand it to, and under Mono InvokeRequired stays
+        ' True, so the text is then set here as before.
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String)(AddressOf ShowHTML), html) : Exit Sub
+        rtbHTML.Text = html
+        rtbHTML.AutoWordSelection = False
     End Sub
 
     Function DownloadResults(ByVal url As String)
@@ -341,7 +349,8 @@ Public Class DTSNew
         Catch ex As Exception
             MessageBox.Show("Could not upload the file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        Me.Close()
+        ' The form is closed on its own thread, unless the user has closed it already.
+        If IsHandleCreated Then Invoke(New MethodInvoker(AddressOf Close))
     End Sub
 
     Sub Save()
