@@ -109,7 +109,7 @@ Public Class frmMain
         For i = h To lstWebsites.Items.Count - 1
             If lstWebsites.GetItemChecked(i) Then
                 Try
-                    lstLog.Items.Insert(0, "Searching on " & lstWebsites.Items(i))
+                    AddLog("Searching on " & lstWebsites.Items(i))
                     ' The index i picks both the ticked site and its URL, so WEBSITES_URL must
                     ' stay in the same order as the items of lstWebsites.
                     feed = BACKEND_URL & "q=" & Uri.EscapeDataString(QUERY) & "&w=" & WEBSITES_URL(i)
@@ -117,26 +117,14 @@ Public Class frmMain
                     XMLreader.XmlResolver = Nothing
                     Do While XMLreader.Read()
                         If XMLreader.Name = "Torrent" And XMLreader.IsStartElement = True Then
-                            ' The item text plus six sub-items give indices 0 to 6. Index 6 holds
-                            ' the URL, which has no visible column and is read on double-click.
-                            lstResults.Items.Add("")
-                            lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
-                            lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
-                            lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
-                            lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
-                            lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
-                            lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+                            AddRow()
                         End If
                         ' This runs before the tag checks below, so the text node read after a
                         ' field's start tag fills the field chosen on the previous read. A field
                         ' before any Torrent element has no row to fill and throws, which is
                         ' logged as "Failed".
                         If lastname <> "" Then
-                            If lastname = "0" Then
-                                lstResults.Items(lstResults.Items.Count - 1).Text = XMLreader.Value.Replace("%26", "&")
-                            Else
-                                lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(lastname)).Text = XMLreader.Value.Replace("%26", "&")
-                            End If
+                            SetField(lastname, XMLreader.Value)
                             lastname = ""
                         End If
                         If XMLreader.Name = "Name" And XMLreader.IsStartElement = True Then
@@ -162,12 +150,48 @@ Public Class frmMain
                         End If
                     Loop
                     XMLreader.Close()
-                    lstLog.Items.Insert(0, "Done")
+                    AddLog("Done")
                 Catch ex As Exception
-                    lstLog.Items.Insert(0, "Failed")
+                    AddLog("Failed")
                 End Try
             End If
         Next
+        EndSearch()
+    End Sub
+
+    ' The search thread hands every change to a control to the form's thread, which made it.
+    ' Once the window is closed there is no handle to hand it to, and under Mono InvokeRequired
+    ' stays True, so the change is then made on the search thread as before.
+    Private Sub AddLog(ByVal text As String)
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String)(AddressOf AddLog), text) : Exit Sub
+        lstLog.Items.Insert(0, text)
+    End Sub
+
+    Private Sub AddRow()
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New MethodInvoker(AddressOf AddRow)) : Exit Sub
+        ' The item text plus six sub-items give indices 0 to 6. Index 6 holds
+        ' the URL, which has no visible column and is read on double-click.
+        lstResults.Items.Add("")
+        lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+        lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+        lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+        lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+        lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+        lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
+    End Sub
+
+    Private Sub SetField(ByVal lastname As String, ByVal value As String)
+        ' Invoke passes an exception back, so a field with no row is still logged as "Failed".
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String, String)(AddressOf SetField), lastname, value) : Exit Sub
+        If lastname = "0" Then
+            lstResults.Items(lstResults.Items.Count - 1).Text = value.Replace("%26", "&")
+        Else
+            lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(lastname)).Text = value.Replace("%26", "&")
+        End If
+    End Sub
+
+    Private Sub EndSearch()
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New MethodInvoker(AddressOf EndSearch)) : Exit Sub
         lstResults.HeaderStyle = ColumnHeaderStyle.Clickable
         lstLog.Items.Insert(0, "No. of Results: " & lstResults.Items.Count)
     End Sub
