@@ -74,18 +74,28 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D2_AMembersSiteWithoutCookiesAndASiteThatFailsGiveNoRows()
+    Public Sub D2_AMembersSiteWithoutCookiesASiteThatFailsAndAnUnreadableSeedGiveNoRows()
+        WriteValue("Torrents Example", "Checked", "False")
         WriteValue("Members Example", "Checked", "True")
-        WriteValue("Gone", "Name", "Gone")
-        WriteValue("Gone", "Checked", "True")
-        WriteValue("Gone", "Type", "Public")
+        For Each site As String In {"Gone", "Swapped"}
+            WriteValue(site, "Name", site)
+            WriteValue(site, "Checked", "True")
+            WriteValue(site, "Type", "Public")
+            WriteValue(site, "DL", "http://torrents.example/get/<id>")
+        Next
         WriteValue("Gone", "URL", "http://gone.example/search.php?q=<query>")
+        ' The seed is read from the name cell. The first match, "Sintel 4K", makes AddResult throw on
+        ' the form's thread; the search thread gets the exception and drops the site's other matches
+        ' (two of them, with no digit, would be filtered).
+        WriteValue("Swapped", "URL", "http://torrents.example/search.php?q=<query>")
+        WriteValue("Swapped", "Definition", Definition.Replace("-name-", "#").Replace("-seed-", "-name-").Replace("#", "-seed-"))
         main.Show()
-        Search("sintel", "No")
+        Search("s", "No")
         Dim lines As String() = Log(main.lstLog)
-        Assert.Equal({"Sintel 4K"}, main.lstResults.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
-        Assert.Contains("Connecting to Gone...", lines)
+        Assert.Empty(main.lstResults.Items)
+        Assert.Equal("Search results: 0     Filtered results: 0", lines(0))
         Assert.Equal("Failed!", lines(Array.IndexOf(lines, "Connecting to Gone...") - 1))
+        Assert.Equal("Done!", lines(Array.IndexOf(lines, "Connecting to Swapped...") - 3))
         Assert.Equal(2, lines.Count(Function(l) l = "Done!"))
     End Sub
 
