@@ -60,8 +60,9 @@ Public Class LordaFenTests
         main.txtQuery.Text = "dream"
         main.lstWebsites.SetItemChecked(0, False)
         main.lstWebsites.SetItemChecked(1, False)
-        main.btnSearch.PerformClick()
-        Threading.Thread.Sleep(500)
+        ' A search thread would hand its log lines to this thread, so messages are pumped meanwhile.
+        Dim waited As DateTime = DateTime.Now.AddMilliseconds(500)
+        Run(Sub() main.btnSearch.PerformClick(), Function() DateTime.Now > waited)
         Assert.Empty(main.lstLog.Items)
         Assert.Empty(main.lstResults.Items)
     End Sub
