@@ -11,6 +11,7 @@ Public Class DTSTests
     Public Sub New()
         ResetRegistry()
         main = New DTSMain
+        SetQuery("")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -25,6 +26,11 @@ Public Class DTSTests
         WriteValue("Members Example", "Checked", "True")
         WriteValue("Members Example", "UserID Value", "4021")
         WriteValue("Members Example", "Pass Value", "48fc17da267429fb")
+    End Sub
+
+    ''' <summary>Sets the query that AddResult filters by, as a search does.</summary>
+    Private Sub SetQuery(ByVal query As String)
+        GetType(DTSMain).GetField("query", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, query)
     End Sub
 
     Private Function Search(ByVal query As String, ParamArray answers() As String) As List(Of String)
@@ -71,6 +77,15 @@ Public Class DTSTests
         main.txtQuery.Text = ""
         main.btnSearch.PerformClick()
         Assert.Equal("Search results: 0     Filtered results: 1", Log(main.lstLog)(0))
+        ' Enter while a search runs starts no second one, and text typed meanwhile filters nothing.
+        main.txtQuery.Text = "bunny"
+        Run(Sub()
+                main.btnSearch.PerformClick()
+                main.txtQuery.Text = "dead"
+                main.StartSearch()
+            End Sub, Function() Log(main.lstLog).Any(Function(l) l.StartsWith("Search results:")))
+        Assert.Equal({"Big Buck Bunny 1080p", "Big Buck Bunny Soundtrack"}, main.lstResults.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(n) n))
+        Assert.Contains("dead" & vbTab & "1", File.ReadAllLines(Path.Combine(ServerData, "counts.txt")))
     End Sub
 
     <Fact>
@@ -222,7 +237,7 @@ Public Class DTSTests
 
     <Fact>
     Public Sub AddResultFiltersSeedsAndMissingWordsAndNamesAnUnknownCategory()
-        main.txtQuery.Text = "big bunny"
+        SetQuery("big bunny")
         main.AddResult("Big Buck Bunny", "700 MB", "0", "1", "Movies", "w", "d")
         main.AddResult("Big Buck Bunny", "700 MB", "n/a", "1", "Movies", "w", "d")
         main.AddResult("Big Buck", "700 MB", "5", "1", "Movies", "w", "d")

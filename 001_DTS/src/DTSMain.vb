@@ -136,6 +136,9 @@ Public Class DTSMain
     End Sub
 
     Public Sub StartSearch()
+        ' Search stays disabled until the running search ends. Enter does not go through the
+        ' button, so a search that still runs is checked for here.
+        If btnSearch.Enabled = False Then Exit Sub
         ' An empty site list or empty query returns before the buttons are disabled, so nothing
         ' needs re-enabling.
         If lstWebsites.Items.Count = 0 Then Exit Sub
@@ -143,6 +146,7 @@ Public Class DTSMain
         If query = "" Then Exit Sub
 
         ' Disable buttons
+        btnSearch.Enabled = False
         btnRefresh.Enabled = False
         btnEdit.Enabled = False
 
@@ -187,6 +191,7 @@ Public Class DTSMain
         If InvokeRequired AndAlso IsHandleCreated Then Invoke(New MethodInvoker(AddressOf EndSearch)) : Exit Sub
         ' Sorting is offered only after every site has been searched.
         lstResults.HeaderStyle = ColumnHeaderStyle.Clickable
+        btnSearch.Enabled = True
         btnRefresh.Enabled = True
         btnEdit.Enabled = True
         ' The log is newest first, so this summary lands above the per-site lines.
@@ -270,7 +275,7 @@ Public Class DTSMain
         Dim i As Integer = 0
         Dim word As String
         Dim sname As String = name.ToLower
-        Dim sk As String = txtQuery.Text.ToLower
+        Dim sk As String = query.ToLower
         ' Every space-separated word of the query must appear in the name, ignoring case. A double
         ' space yields an empty word, and that always passes because IndexOf("") is 0.
         Dim s() As String = sk.Split(" ")
