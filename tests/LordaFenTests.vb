@@ -48,7 +48,11 @@ Public Class LordaFenTests
                       "Elephants Dream Extras|2.1 GB|5|2|Movies|Members Example|http://members.example/get/204"}, Rows(main.lstResults))
         Assert.Equal({"No. of Results: 2", "Done", "Searching on Members Example", "Done", "Searching on Torrents Example"}, Log(main.lstLog))
         main.lstWebsites.SetItemChecked(1, False)
-        Search("dream")
+        ' Enter while the search runs starts no second one.
+        Run(Sub()
+                main.btnSearch.PerformClick()
+                main.StartSearchThread()
+            End Sub, Function() Log(main.lstLog).Any(Function(l) l.StartsWith("No. of Results:")))
         Assert.Equal({"No. of Results: 1", "Done", "Searching on Torrents Example"}, Log(main.lstLog))
     End Sub
 

@@ -87,6 +87,9 @@ Public Class frmMain
     End Sub
 
     Public Sub StartSearchThread()
+        ' Search stays disabled until the running search ends. Enter does not go through the
+        ' button, so a search that still runs is checked for here.
+        If btnSearch.Enabled = False Then Exit Sub
         If lstWebsites.Items.Count = 0 Or lstWebsites.CheckedItems.Count = 0 Then Exit Sub
         ' The query is kept in a field because the search thread reads it from there.
         QUERY = txtQuery.Text
@@ -98,6 +101,7 @@ Public Class frmMain
         lstResults.ListViewItemSorter = Nothing
         SORTRESULTSBY = Windows.Forms.SortOrder.Ascending
         lstResults.HeaderStyle = ColumnHeaderStyle.None
+        btnSearch.Enabled = False
         Dim TheSearchThread As New System.Threading.Thread(AddressOf Me.SearchTheWebsites)
         TheSearchThread.Start()
     End Sub
@@ -193,6 +197,7 @@ Public Class frmMain
     Private Sub EndSearch()
         If InvokeRequired AndAlso IsHandleCreated Then Invoke(New MethodInvoker(AddressOf EndSearch)) : Exit Sub
         lstResults.HeaderStyle = ColumnHeaderStyle.Clickable
+        btnSearch.Enabled = True
         lstLog.Items.Insert(0, "No. of Results: " & lstResults.Items.Count)
     End Sub
 
