@@ -141,7 +141,11 @@ Public Class DTSTests
         For Each row As ListViewItem In main.lstResults.Items
             row.Focused = True
             Dim before As Integer = main.lstLog.Items.Count
-            Run(Sub() Raise(main.lstResults, "OnDoubleClick", EventArgs.Empty), Function() main.lstLog.Items.Count = before + 2)
+            ' A click on the other row while the file downloads changes nothing.
+            Run(Sub()
+                    Raise(main.lstResults, "OnDoubleClick", EventArgs.Empty)
+                    main.lstResults.Items(1 - row.Index).Focused = True
+                End Sub, Function() main.lstLog.Items.Count = before + 2)
         Next
         Assert.Equal({"Failed!", "Downloading torrent file for Nothing", "Done!", "Downloading torrent file for Sintel Making Of"}, Log(main.lstLog))
         Assert.StartsWith("d8:announce31:http://members.example/announce4:infod6:lengthi838860800e4:name16:Sintel Making Of", File.ReadAllText("Sintel Making Of.torrent"))

@@ -458,19 +458,20 @@ Public Class DTSMain
     End Sub
 
     Private Sub lstResults_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstResults.DoubleClick
-        ' Download torrent on double click
+        ' Download torrent on double click. The row is read here, on the form's thread, so a
+        ' click on another row while the file downloads does not change what is saved.
         Dim download As New System.Threading.Thread(AddressOf DownloadTorrent)
-        download.Start()
+        download.Start(lstResults.FocusedItem)
     End Sub
 
-    Public Sub DownloadTorrent()
+    Public Sub DownloadTorrent(ByVal item As ListViewItem)
         ' Download torrent
-        AddLog("Downloading torrent file for " & lstResults.FocusedItem.Text)
+        AddLog("Downloading torrent file for " & item.Text)
 
         Try
             ' SubItems(6) holds the download link added last in AddResult. It has no column
             ' header, so it is stored but not shown.
-            Dim hwrequest As HttpWebRequest = CType(WebRequest.Create(lstResults.FocusedItem.SubItems(6).Text), HttpWebRequest)
+            Dim hwrequest As HttpWebRequest = CType(WebRequest.Create(item.SubItems(6).Text), HttpWebRequest)
             Dim hwresponse As HttpWebResponse
             Dim userName As String
             Dim userValue As String
@@ -482,7 +483,7 @@ Public Class DTSMain
             ' Load login settings
             Dim subKey As RegistryKey
             ' SubItems(5) is the website name, which is also its registry key name.
-            subKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\Dynamic Torrent Searcher\\" & lstResults.FocusedItem.SubItems(5).Text, False)
+            subKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\Dynamic Torrent Searcher\\" & item.SubItems(5).Text, False)
             Dim check As String = subKey.GetValue("Type")
             If check = "Members" Then
                 userName = subKey.GetValue("UserID Name")
@@ -495,7 +496,7 @@ Public Class DTSMain
             ' Login if necissary
             If check = "Members" Then
                 Dim myCache As New CookieContainer(5)
-                Dim myUri As New Uri(lstResults.FocusedItem.SubItems(6).Text.Substring(0, lstResults.FocusedItem.SubItems(6).Text.IndexOf("/", 8)))
+                Dim myUri As New Uri(item.SubItems(6).Text.Substring(0, item.SubItems(6).Text.IndexOf("/", 8)))
                 myCache.SetCookies(myUri, userName + "=" + userValue)
                 myCache.SetCookies(myUri, passName + "=" + passValue)
                 hwrequest.CookieContainer = myCache
@@ -505,7 +506,7 @@ Public Class DTSMain
             Dim smResponse As Stream = hwresponse.GetResponseStream()
             ' The file goes to the current folder, and FileMode.Create overwrites an existing file
             ' with the same name.
-            Dim fsFile As New FileStream(TorrentFileName(lstResults.FocusedItem.Text), FileMode.Create)
+            Dim fsFile As New FileStream(TorrentFileName(item.Text), FileMode.Create)
             Dim sReadData(4096) As Byte
             Dim iReadByteSize As Integer = smResponse.Read(sReadData, 0, sReadData.Length)
             While iReadByteSize > 0
