@@ -120,15 +120,19 @@ Public Class DTSTests
         main.AddResult("b", "700 MB", "5", "20", "x", "w", "d")
         main.AddResult("a", "1434 MB", "40", "3", "x", "w", "d")
         main.AddResult("c", "90 MB", "100", "1", "x", "w", "d")
+        main.AddResult("d", "1 MB", "7", "", "x", "w", "d")
         Dim names = Function() String.Concat(main.lstResults.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
         Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(2))
-        Assert.Equal("cab", names())
+        Assert.Equal("cadb", names())
         Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(2))
-        Assert.Equal("bac", names())
+        Assert.Equal("bdac", names())
         Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
-        Assert.Equal("abc", names())
+        Assert.Equal("abcd", names())
         Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(0))
-        Assert.Equal("cba", names())
+        Assert.Equal("dcba", names())
+        ' A leecher count that is no number sorts as 0.
+        Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(3))
+        Assert.Equal("bacd", names())
     End Sub
 
     <Fact>

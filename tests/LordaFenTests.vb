@@ -75,11 +75,15 @@ Public Class LordaFenTests
     Public Sub L3_AColumnClickSortsAndEachClickFlipsTheOrder()
         main.Show()
         Search("e")
-        Dim seeders = Function() main.lstResults.Items.Cast(Of ListViewItem)().Select(Function(i) CInt(i.SubItems(2).Text)).ToArray()
+        ' A row whose counts and size are no numbers sorts as 0.
+        main.lstResults.Items.Add(New ListViewItem({"No numbers", "", "", "", "c", "w", "u"}))
+        Dim seeders = Function() main.lstResults.Items.Cast(Of ListViewItem)().Select(Function(i) Val(i.SubItems(2).Text)).ToArray()
         Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(2))
         Assert.Equal(seeders().OrderByDescending(Function(s) s), seeders())
         Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(2))
         Assert.Equal(seeders().OrderBy(Function(s) s), seeders())
+        Raise(main.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
+        Assert.Equal("No numbers", main.lstResults.Items(main.lstResults.Items.Count - 1).Text)
     End Sub
 
     <Fact>

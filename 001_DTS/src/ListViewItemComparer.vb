@@ -24,9 +24,12 @@ Friend Class ListViewItemComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim numX, numY As Integer
         If col = 2 Or col = 3 Then
-            ' Compared by value, so "10" sorts next to "9" rather than next to "1".
-            numX = CInt(CType(x, ListViewItem).SubItems(col).Text)
-            numY = CInt(CType(y, ListViewItem).SubItems(col).Text)
+            ' Compared by value, so "10" sorts next to "9" rather than next to "1". A count that is
+            ' empty or no number counts as 0.
+            Dim cellX As String = CType(x, ListViewItem).SubItems(col).Text
+            Dim cellY As String = CType(y, ListViewItem).SubItems(col).Text
+            If IsNumeric(cellX) Then numX = CInt(cellX)
+            If IsNumeric(cellY) Then numY = CInt(cellY)
             If sort = SortOrder.Ascending Then
                 Return numY.CompareTo(numX)
             End If

@@ -259,10 +259,12 @@ Friend Class ListViewItemComparer
        ByVal y As Object) As Integer Implements IComparer.Compare
         Dim int_x As Integer
         Dim int_y As Integer
-        ' Seeders and leechers must be whole numbers or CInt throws.
+        ' Seeders and leechers that are empty or no number count as 0.
         If col = 2 Or col = 3 Then
-            int_x = CInt(CType(x, ListViewItem).SubItems(col).Text)
-            int_y = CInt(CType(y, ListViewItem).SubItems(col).Text)
+            Dim cell_x As String = CType(x, ListViewItem).SubItems(col).Text
+            Dim cell_y As String = CType(y, ListViewItem).SubItems(col).Text
+            If IsNumeric(cell_x) Then int_x = CInt(cell_x)
+            If IsNumeric(cell_y) Then int_y = CInt(cell_y)
             ' For the numeric columns, Ascending puts the largest value first.
             If sort = Windows.Forms.SortOrder.Ascending Then
                 Return int_y.CompareTo(int_x)
@@ -273,13 +275,13 @@ Friend Class ListViewItemComparer
             Dim x_str As String = CType(x, ListViewItem).SubItems(col).Text()
             Dim y_str As String = CType(y, ListViewItem).SubItems(col).Text()
             ' Only leading digits count, so "700 MB" compares as 700 and "1.4 GB" as 1. Text that
-            ' does not start with a digit gives "" and CInt throws.
+            ' does not start with a digit gives "", which Val reads as 0.
             Dim x_val As String = Regex.Match(x_str, "\d*").Value
             Dim y_val As String = Regex.Match(y_str, "\d*").Value
             If sort = Windows.Forms.SortOrder.Ascending Then
-                Return CInt(y_val).CompareTo(CInt(x_val))
+                Return Val(y_val).CompareTo(Val(x_val))
             Else
-                Return CInt(x_val).CompareTo(CInt(y_val))
+                Return Val(x_val).CompareTo(Val(y_val))
             End If
         Else
             Dim x_str As String = CType(x, ListViewItem).SubItems(col).Text()
