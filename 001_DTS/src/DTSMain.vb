@@ -110,8 +110,8 @@ Public Class DTSMain
     Public Sub UpdateDTS()
         Try
             Dim latestVersion As String = DownloadResults("http://updates.example/version.txt")
-            ' The versions are compared as text, not as numbers, so "3.10" sorts before "3.2".
-            If latestVersion > DTSVERSION Then
+            ' The versions are compared part by part as numbers, so "3.10" is newer than "3.2".
+            If New Version(latestVersion) > New Version(DTSVERSION) Then
                 ' New version
                 Dim r As DialogResult = MessageBox.Show("A new version is available. Go to website and download?", "New version!", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                 If r = DialogResult.Yes Then
