@@ -129,7 +129,7 @@ Public Class DTSMain
 
     Public Sub CountSearch()
         Try
-            DownloadResults("http://updates.example/count.php?query=" & query)
+            DownloadResults("http://updates.example/count.php?query=" & Uri.EscapeDataString(query))
         Catch ex As Exception
             ' No internet connection or some other error
         End Try
@@ -374,11 +374,11 @@ Public Class DTSMain
 
             ' Download
             If LoginType = "Public" Then
-                searchResults = DownloadResults(url.Replace("<query>", query))
+                searchResults = DownloadResults(url.Replace("<query>", Uri.EscapeDataString(query)))
             Else
                 ' This is reached for any Type except "Public", including a missing value, in
                 ' which case the cookie names are Nothing.
-                searchResults = DownloadResultsCookies(url.Replace("<query>", query), UserN, UserV, User, Pass)
+                searchResults = DownloadResultsCookies(url.Replace("<query>", Uri.EscapeDataString(query)), UserN, UserV, User, Pass)
             End If
 
             ' Display

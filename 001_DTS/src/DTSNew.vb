@@ -167,8 +167,8 @@ Public Class DTSNew
     Public Sub Search()
         Try
             ShowHTML("Downloading...")
-            ' The query is inserted into the URL as typed, without encoding.
-            ShowHTML(DownloadResults(txtURL.Text.Replace("<query>", txtQuery.Text)))
+            ' The query is encoded, so "&", "#" or "+" in it reach the website as typed.
+            ShowHTML(DownloadResults(txtURL.Text.Replace("<query>", Uri.EscapeDataString(txtQuery.Text))))
         Catch ex As Exception
             ShowHTML("")
             MessageBox.Show("Failed to download the results. Please check your settings.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
