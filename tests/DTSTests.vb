@@ -110,8 +110,8 @@ Public Class DTSTests
         Assert.Empty(main.lstResults.Items)
         Assert.Equal("Search results: 0     Filtered results: 0", lines(0))
         Assert.Equal("Failed!", lines(Array.IndexOf(lines, "Connecting to Gone...") - 1))
-        Assert.Equal("Done!", lines(Array.IndexOf(lines, "Connecting to Swapped...") - 3))
-        Assert.Equal(2, lines.Count(Function(l) l = "Done!"))
+        Assert.Equal("Failed!", lines(Array.IndexOf(lines, "Connecting to Swapped...") - 3))
+        Assert.Equal(1, lines.Count(Function(l) l = "Done!"))
     End Sub
 
     <Fact>

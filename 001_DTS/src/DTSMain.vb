@@ -422,9 +422,9 @@ Public Class DTSMain
             ' Display
             AddLog("Done!")
         Catch ex As Exception
-            ' A parsing error also logs "Done!", and the matches not yet added from this site are
+            ' A parsing error logs "Failed!", and the matches not yet added from this site are
             ' lost.
-            AddLog("Done!")
+            AddLog("Failed!")
         End Try
     End Sub
 
