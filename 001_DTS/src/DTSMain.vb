@@ -522,13 +522,13 @@ Public Class DTSMain
     End Sub
 
     ''' <summary>
-    ''' For example, "a/b:c" becomes "a_b_c.torrent", so the name cannot point into another folder
-    ''' or drive.
+    ''' Each character that a file name cannot hold becomes "_". For example, "a/b:c" becomes
+    ''' "a_b_c.torrent" on Windows, so the name cannot point into another folder or drive.
     ''' </summary>
     Private Function TorrentFileName(ByVal name As String) As String
         ' Keeps the torrent name as a single file name in the current folder
         Dim c As Char
-        For Each c In New Char() {Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar, Path.VolumeSeparatorChar}
+        For Each c In Path.GetInvalidFileNameChars()
             name = name.Replace(c, "_"c)
         Next
         Return name & ".torrent"

@@ -355,8 +355,8 @@ Public Class DTSNew
 
     Sub Save()
         ' The path is relative, so the file goes to the current directory and is named after the
-        ' website name.
-        Dim xmlTr As New System.IO.StreamWriter(txtName.Text & ".reg")
+        ' website name, with "_" for each character that a file name cannot hold.
+        Dim xmlTr As New System.IO.StreamWriter(String.Join("_", txtName.Text.Split(Path.GetInvalidFileNameChars())) & ".reg")
         ' This header line is what lets the registry editor import the file.
         xmlTr.WriteLine("Windows Registry Editor Version 5.00")
         ' Each definition gets its own key, named after the website name.
