@@ -27,6 +27,9 @@ Public Class DTSEdit
         Dim pen As New Pen(Color.Gray)
         e.Graphics.FillRectangle(bg, 10, 10, Me.Width - 28, Me.Height - 53)
         e.Graphics.DrawRectangle(pen, 10, 10, Me.Width - 28, Me.Height - 53)
+        ' Freed at once, so repaints do not pile up drawing handles.
+        bg.Dispose()
+        pen.Dispose()
 
     End Sub
 

@@ -87,7 +87,14 @@ Public Class DTSMain
         e.Graphics.DrawString("Dynamic Torrent Searcher " & DTSVERSION, titleFont, red, 230, 24)
         ' The resource name must be the root namespace followed by the file name. It is loaded
         ' again on every paint.
-        e.Graphics.DrawImage(Image.FromStream(exe.GetManifestResourceStream("DTS.arrow.gif")), 80, 16)
+        Dim arrow As Image = Image.FromStream(exe.GetManifestResourceStream("DTS.arrow.gif"))
+        e.Graphics.DrawImage(arrow, 80, 16)
+        ' What each paint makes is freed at once, so repaints do not pile up drawing handles.
+        arrow.Dispose()
+        bgBrush.Dispose()
+        gray.Dispose()
+        titleFont.Dispose()
+        red.Dispose()
     End Sub
 
     Private Sub DTSMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

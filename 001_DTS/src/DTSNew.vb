@@ -30,6 +30,11 @@ Public Class DTSNew
         ElseIf pnlStep5.Visible = True Then
             e.Graphics.DrawString("Step 5 - Save Definition File", SetupFont, textBrush, 20, 20)
         End If
+        ' What each paint makes is freed at once, so repaints do not pile up drawing handles.
+        bgBrush.Dispose()
+        rectDetails.Dispose()
+        SetupFont.Dispose()
+        textBrush.Dispose()
 
     End Sub
 
