@@ -232,7 +232,7 @@ Public Class DTSMain
         ' Retrieves data from specified url with cookies
         Dim myRequest As HttpWebRequest = WebRequest.Create(url)
         ' The capacity of 5 leaves room for the two login cookies.
-        Dim myCache As New CookieContainer(5)
+        Dim myCookies As New CookieContainer(5)
         Dim myUri As New Uri(url.Substring(0, url.IndexOf("/", 8)))
         Dim myResponse As HttpWebResponse
         Dim responseStream As Stream
@@ -240,11 +240,11 @@ Public Class DTSMain
         Dim Results As String
 
         ' Add in cookies
-        myCache.SetCookies(myUri, (uname & "=" & uval))
-        myCache.SetCookies(myUri, (pname & "=" & pval))
+        myCookies.SetCookies(myUri, (uname & "=" & uval))
+        myCookies.SetCookies(myUri, (pname & "=" & pval))
 
         ' Get data
-        myRequest.CookieContainer = myCache
+        myRequest.CookieContainer = myCookies
         myResponse = CType(myRequest.GetResponse(), HttpWebResponse)
         responseStream = myResponse.GetResponseStream()
         reader = New StreamReader(responseStream)
@@ -279,18 +279,16 @@ Public Class DTSMain
         End If
 
         ' Search for relevent keywords
-        Dim i As Integer = 0
         Dim word As String
         Dim sname As String = name.ToLower
-        Dim sk As String = query.ToLower
+        Dim keywords As String = query.ToLower
         ' Every space-separated word of the query must appear in the name, ignoring case. A double
         ' space yields an empty word, and that always passes because IndexOf("") is 0.
-        Dim s() As String = sk.Split(" ")
-        For Each word In s
-            If sname.IndexOf(s(i)) = -1 Then
+        Dim words() As String = keywords.Split(" ")
+        For Each word In words
+            If sname.IndexOf(word) = -1 Then
                 add = False
             End If
-            i += 1
         Next
 
         ' Add to listview
@@ -343,8 +341,8 @@ Public Class DTSMain
     Public Sub SearchWebsite(ByVal website As String)
         Dim def As String
         Dim DL As String
-        Dim Pass As String
-        Dim User As String
+        Dim PassV As String
+        Dim PassN As String
         Dim UserN As String
         Dim UserV As String
         Dim LoginType As String
@@ -366,8 +364,8 @@ Public Class DTSMain
         If LoginType = "Members" Then
             UserN = subKey.GetValue("UserID Name")
             UserV = subKey.GetValue("UserID Value")
-            User = subKey.GetValue("Pass Name")
-            Pass = subKey.GetValue("Pass Value")
+            PassN = subKey.GetValue("Pass Name")
+            PassV = subKey.GetValue("Pass Value")
         End If
         url = subKey.GetValue("URL")
 
@@ -385,7 +383,7 @@ Public Class DTSMain
             Else
                 ' This is reached for any Type except "Public", including a missing value, in
                 ' which case the cookie names are Nothing.
-                searchResults = DownloadResultsCookies(url.Replace("<query>", Uri.EscapeDataString(query)), UserN, UserV, User, Pass)
+                searchResults = DownloadResultsCookies(url.Replace("<query>", Uri.EscapeDataString(query)), UserN, UserV, PassN, PassV)
             End If
 
             ' Display
@@ -491,8 +489,8 @@ Public Class DTSMain
             Dim subKey As RegistryKey
             ' SubItems(5) is the website name, which is also its registry key name.
             subKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\Dynamic Torrent Searcher\\" & item.SubItems(5).Text, False)
-            Dim check As String = subKey.GetValue("Type")
-            If check = "Members" Then
+            Dim loginType As String = subKey.GetValue("Type")
+            If loginType = "Members" Then
                 userName = subKey.GetValue("UserID Name")
                 userValue = subKey.GetValue("UserID Value")
                 passName = subKey.GetValue("Pass Name")
@@ -501,12 +499,12 @@ Public Class DTSMain
             subKey.Close()
 
             ' Login if necissary
-            If check = "Members" Then
-                Dim myCache As New CookieContainer(5)
+            If loginType = "Members" Then
+                Dim myCookies As New CookieContainer(5)
                 Dim myUri As New Uri(item.SubItems(6).Text.Substring(0, item.SubItems(6).Text.IndexOf("/", 8)))
-                myCache.SetCookies(myUri, userName + "=" + userValue)
-                myCache.SetCookies(myUri, passName + "=" + passValue)
-                hwrequest.CookieContainer = myCache
+                myCookies.SetCookies(myUri, userName + "=" + userValue)
+                myCookies.SetCookies(myUri, passName + "=" + passValue)
+                hwrequest.CookieContainer = myCookies
             End If
 
             hwresponse = CType(hwrequest.GetResponse(), HttpWebResponse)
