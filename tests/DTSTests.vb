@@ -272,10 +272,10 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub REExtractsEachFieldOfAMatch()
+    Public Sub ExtractFieldReadsEachFieldOfAMatch()
         Dim match As String = "<tr><td>Movies</td><td><a href=""/details/101"">Big <b>Buck</b> Bunny</a></td><td>700 MB</td><td>154</td><td>12</td></tr>"
-        Assert.Equal({"Movies", "101", "Big Buck Bunny", "700 MB", "154", "12"}, {"-cat-", "-id-", "-name-", "-size-", "-seed-", "-leech-"}.Select(Function(f) CStr(main.RE(match, f, Definition))))
-        Assert.ThrowsAny(Of Exception)(Function() main.RE(match, "-cat-", "<tr><td>-name-</td></tr>"))
+        Assert.Equal({"Movies", "101", "Big Buck Bunny", "700 MB", "154", "12"}, {"-cat-", "-id-", "-name-", "-size-", "-seed-", "-leech-"}.Select(Function(f) CStr(main.ExtractField(match, f, Definition))))
+        Assert.ThrowsAny(Of Exception)(Function() main.ExtractField(match, "-cat-", "<tr><td>-name-</td></tr>"))
     End Sub
 
     <Fact>

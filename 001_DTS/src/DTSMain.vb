@@ -407,21 +407,21 @@ Public Class DTSMain
 
                 ' Link
                 If downLinkTmp.IndexOf("<id>") <> -1 Then
-                    downLinkTmp = downLinkTmp.Replace("<id>", RE(resultMatch.Value, "-id-", def))
+                    downLinkTmp = downLinkTmp.Replace("<id>", ExtractField(resultMatch.Value, "-id-", def))
                 End If
                 If downLinkTmp.IndexOf("<name>") <> -1 Then
-                    downLinkTmp = downLinkTmp.Replace("<name>", RE(resultMatch.Value, "-name-", def))
+                    downLinkTmp = downLinkTmp.Replace("<name>", ExtractField(resultMatch.Value, "-name-", def))
                 End If
 
                 ' Category
                 If def.IndexOf("-cat-") <> -1 Then
-                    cat = RE(resultMatch.Value, "-cat-", def)
+                    cat = ExtractField(resultMatch.Value, "-cat-", def)
                 Else
                     cat = "Unknown"
                 End If
 
                 ' Add to results
-                AddResult(RE(resultMatch.Value, "-name-", def), RE(resultMatch.Value, "-size-", def), RE(resultMatch.Value, "-seed-", def), RE(resultMatch.Value, "-leech-", def), cat, website, downLinkTmp)
+                AddResult(ExtractField(resultMatch.Value, "-name-", def), ExtractField(resultMatch.Value, "-size-", def), ExtractField(resultMatch.Value, "-seed-", def), ExtractField(resultMatch.Value, "-leech-", def), cat, website, downLinkTmp)
             Next
 
             ' Display
@@ -435,15 +435,16 @@ Public Class DTSMain
 
     ' Regular expression search function
     ' Extracts the value of one field from a matched result using the definition
-    Public Function RE(ByVal temp As String, ByVal opt As String, ByVal def As String)
-        ' Deletes the part of the match covered by the definition text before opt. Every
-        ' definition must contain -name-, -size-, -seed- and -leech-, because IndexOf returning -1
-        ' makes Substring throw and the caller's Catch drops this site's remaining matches.
-        temp = Regex.Replace(temp, Regex.Replace(def.Substring(0, def.IndexOf(opt)), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), "")
-        ' Deletes the part covered by the text after opt, then strips tags. With
-        ' "<td>-name-</td><td>-size-</td>" and opt "-name-", "<td>" and "</td><td>…</td>" are
-        ' removed and only the name text is left.
-        temp = Regex.Replace(Regex.Replace(temp, Regex.Replace(def.Substring(def.IndexOf(opt) + opt.Length), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), ""), "<[^>]*>", "")
+    Public Function ExtractField(ByVal temp As String, ByVal placeholder As String, ByVal def As String)
+        ' Deletes the part of the match covered by the definition text before the placeholder.
+        ' Every definition must contain -name-, -size-, -seed- and -leech-, because IndexOf
+        ' returning -1 makes Substring throw and the caller's Catch drops this site's remaining
+        ' matches.
+        temp = Regex.Replace(temp, Regex.Replace(def.Substring(0, def.IndexOf(placeholder)), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), "")
+        ' Deletes the part covered by the text after the placeholder, then strips tags. With
+        ' "<td>-name-</td><td>-size-</td>" and the placeholder "-name-", "<td>" and
+        ' "</td><td>…</td>" are removed and only the name text is left.
+        temp = Regex.Replace(Regex.Replace(temp, Regex.Replace(def.Substring(def.IndexOf(placeholder) + placeholder.Length), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), ""), "<[^>]*>", "")
         Return temp
     End Function
 

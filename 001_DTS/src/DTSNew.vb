@@ -262,10 +262,10 @@ Public Class DTSNew
             For Each FieldMatch In Regex.Matches(rtbHTML.Text, Regex.Replace(rtbRegex.Text, "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"))
                 ' Category is optional in the template. Without -cat-, every row is listed as
                 ' "Unknown".
-                If rtbRegex.Text.IndexOf("-cat-") <> -1 Then Cat = Reg(FieldMatch.Value, "-cat-") Else Cat = "Unknown"
-                ' Name, size, seeders, leechers and id are always passed to Reg, so the template
-                ' must contain each of those placeholders.
-                AddResult(Reg(FieldMatch.Value, "-name-"), Reg(FieldMatch.Value, "-size-"), Reg(FieldMatch.Value, "-seed-"), Reg(FieldMatch.Value, "-leech-"), Cat, txtName.Text, Reg(FieldMatch.Value, "-id-"))
+                If rtbRegex.Text.IndexOf("-cat-") <> -1 Then Cat = ExtractField(FieldMatch.Value, "-cat-") Else Cat = "Unknown"
+                ' Name, size, seeders, leechers and id are always passed to ExtractField, so the
+                ' template must contain each of those placeholders.
+                AddResult(ExtractField(FieldMatch.Value, "-name-"), ExtractField(FieldMatch.Value, "-size-"), ExtractField(FieldMatch.Value, "-seed-"), ExtractField(FieldMatch.Value, "-leech-"), Cat, txtName.Text, ExtractField(FieldMatch.Value, "-id-"))
             Next FieldMatch
         Catch ex As Exception
             MessageBox.Show("An error occured. Please check your values.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -273,14 +273,14 @@ Public Class DTSNew
     End Sub
 
     ''' <summary>
-    ''' Extracts one field from a matched row. The template text before opt, with placeholders
-    ''' turned into lazy wildcards, is removed from the row, then the template text after opt is
-    ''' removed, then any leftover tags are stripped. opt must occur in the template, otherwise
-    ''' IndexOf is -1 and Substring throws into the caller's Catch.
+    ''' Extracts one field from a matched row. The template text before the placeholder, with
+    ''' placeholders turned into lazy wildcards, is removed from the row, then the template text
+    ''' after the placeholder is removed, then any leftover tags are stripped. The placeholder must
+    ''' occur in the template, otherwise IndexOf is -1 and Substring throws into the caller's Catch.
     ''' </summary>
-    Function Reg(ByVal temp As String, ByVal opt As String)
-        temp = Regex.Replace(temp, Regex.Replace(rtbRegex.Text.Substring(0, rtbRegex.Text.IndexOf(opt)), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), "")
-        temp = Regex.Replace(Regex.Replace(temp, Regex.Replace(rtbRegex.Text.Substring(rtbRegex.Text.IndexOf(opt) + opt.Length), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), ""), "<[^>]*>", "")
+    Function ExtractField(ByVal temp As String, ByVal placeholder As String)
+        temp = Regex.Replace(temp, Regex.Replace(rtbRegex.Text.Substring(0, rtbRegex.Text.IndexOf(placeholder)), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), "")
+        temp = Regex.Replace(Regex.Replace(temp, Regex.Replace(rtbRegex.Text.Substring(rtbRegex.Text.IndexOf(placeholder) + placeholder.Length), "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"), ""), "<[^>]*>", "")
         Return temp
     End Function
 
