@@ -12,9 +12,9 @@ Public Class DTSNew
     Private Sub DTSNew_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim bgBrush As New SolidBrush(Color.White)
         e.Graphics.FillRectangle(bgBrush, 10, 10, Me.Width - 28, Me.Height - 53)
-        Dim rectDetails As New Pen(Color.Gray)
-        e.Graphics.DrawRectangle(rectDetails, 10, 10, Me.Width - 28, Me.Height - 53)
-        e.Graphics.DrawRectangle(rectDetails, 10, 10, Me.Width - 28, 40)
+        Dim gray As New Pen(Color.Gray)
+        e.Graphics.DrawRectangle(gray, 10, 10, Me.Width - 28, Me.Height - 53)
+        e.Graphics.DrawRectangle(gray, 10, 10, Me.Width - 28, 40)
         Dim SetupFont As New Font("Arial", 14, FontStyle.Bold)
         Dim textBrush As New SolidBrush(Color.FromArgb(153, 0, 0))
 
@@ -32,7 +32,7 @@ Public Class DTSNew
         End If
         ' What each paint makes is freed at once, so repaints do not pile up drawing handles.
         bgBrush.Dispose()
-        rectDetails.Dispose()
+        gray.Dispose()
         SetupFont.Dispose()
         textBrush.Dispose()
 
@@ -119,23 +119,23 @@ Public Class DTSNew
 
 #Region "Step 1 - Website Information"
     Private Sub btnNext1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext1.Click
-        ' err is True while the input is complete. Any missing field sets it to False and blocks
+        ' filled is True while the input is complete. Any missing field sets it to False and blocks
         ' the step.
-        Dim err As Boolean = True
+        Dim filled As Boolean = True
         If txtName.Text = "" Then
-            err = False
+            filled = False
         ElseIf txtURL.Text = "" Then
-            err = False
+            filled = False
         ElseIf rbtnMembers.Checked = True And txtUserName.Text = "" Then
-            err = False
+            filled = False
         ElseIf rbtnMembers.Checked = True And txtUserValue.Text = "" Then
-            err = False
+            filled = False
         ElseIf rbtnMembers.Checked = True And txtPassName.Text = "" Then
-            err = False
+            filled = False
         ElseIf rbtnMembers.Checked = True And txtPassValue.Text = "" Then
-            err = False
+            filled = False
         End If
-        If err = False Then
+        If filled = False Then
             MessageBox.Show("Please fill in all fields.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             ShowHide(pnlStep2)
@@ -255,18 +255,18 @@ Public Class DTSNew
         lstResults.Items.Clear()
         Try
             Dim Cat As String
-            Dim FieldMatch As Match
+            Dim ResultMatch As Match
             ' Each placeholder becomes a lazy match-anything pattern, and the rest of the template
             ' is used as the regex itself, which is why its metacharacters have to be replaced
             ' with dots. Each match against the whole downloaded page is one result row.
-            For Each FieldMatch In Regex.Matches(rtbHTML.Text, Regex.Replace(rtbRegex.Text, "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"))
+            For Each ResultMatch In Regex.Matches(rtbHTML.Text, Regex.Replace(rtbRegex.Text, "(-default-|-name-|-size-|-seed-|-leech-|-cat-|-id-)", "[\w\W\s\S\d\D]*?"))
                 ' Category is optional in the template. Without -cat-, every row is listed as
                 ' "Unknown".
-                If rtbRegex.Text.IndexOf("-cat-") <> -1 Then Cat = ExtractField(FieldMatch.Value, "-cat-") Else Cat = "Unknown"
+                If rtbRegex.Text.IndexOf("-cat-") <> -1 Then Cat = ExtractField(ResultMatch.Value, "-cat-") Else Cat = "Unknown"
                 ' Name, size, seeders, leechers and id are always passed to ExtractField, so the
                 ' template must contain each of those placeholders.
-                AddResult(ExtractField(FieldMatch.Value, "-name-"), ExtractField(FieldMatch.Value, "-size-"), ExtractField(FieldMatch.Value, "-seed-"), ExtractField(FieldMatch.Value, "-leech-"), Cat, txtName.Text, ExtractField(FieldMatch.Value, "-id-"))
-            Next FieldMatch
+                AddResult(ExtractField(ResultMatch.Value, "-name-"), ExtractField(ResultMatch.Value, "-size-"), ExtractField(ResultMatch.Value, "-seed-"), ExtractField(ResultMatch.Value, "-leech-"), Cat, txtName.Text, ExtractField(ResultMatch.Value, "-id-"))
+            Next ResultMatch
         Catch ex As Exception
             MessageBox.Show("An error occured. Please check your values.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
@@ -349,7 +349,7 @@ Public Class DTSNew
             ' ASCII is enough because every value was URL-encoded, and that output is all ASCII.
             Dim data As Byte() = Encoding.ASCII.GetBytes(str)
 
-            Dim testResult As Byte() = Client.UploadData("http://upload.example/def.php", "POST", data)
+            Client.UploadData("http://upload.example/def.php", "POST", data)
 
         Catch ex As Exception
             MessageBox.Show("Could not upload the file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -361,33 +361,33 @@ Public Class DTSNew
     Sub Save()
         ' The path is relative, so the file goes to the current directory and is named after the
         ' website name, with "_" for each character that a file name cannot hold.
-        Dim xmlTr As New System.IO.StreamWriter(String.Join("_", txtName.Text.Split(Path.GetInvalidFileNameChars())) & ".reg")
+        Dim regFile As New System.IO.StreamWriter(String.Join("_", txtName.Text.Split(Path.GetInvalidFileNameChars())) & ".reg")
         ' This header line is what lets the registry editor import the file.
-        xmlTr.WriteLine("Windows Registry Editor Version 5.00")
+        regFile.WriteLine("Windows Registry Editor Version 5.00")
         ' Each definition gets its own key, named after the website name.
-        xmlTr.WriteLine("[HKEY_CURRENT_USER\Software\Dynamic Torrent Searcher\" & txtName.Text & "]")
+        regFile.WriteLine("[HKEY_CURRENT_USER\Software\Dynamic Torrent Searcher\" & txtName.Text & "]")
         If rbtnPublic.Checked = True Then
             ' Checked is "True" for public sites and "False" for members-only sites.
-            xmlTr.WriteLine("""Checked""=""True""")
+            regFile.WriteLine("""Checked""=""True""")
         ElseIf rbtnMembers.Checked = True Then
-            xmlTr.WriteLine("""Checked""=""False""")
+            regFile.WriteLine("""Checked""=""False""")
         End If
-        xmlTr.WriteLine("""Name""=""" & txtName.Text & """")
+        regFile.WriteLine("""Name""=""" & txtName.Text & """")
         ' A quote inside a .reg string value has to be written as \".
-        xmlTr.WriteLine("""URL""=""" & txtURL.Text.Replace("""", "\""") & """")
+        regFile.WriteLine("""URL""=""" & txtURL.Text.Replace("""", "\""") & """")
         If rbtnPublic.Checked = True Then
-            xmlTr.WriteLine("""Type""=""Public""")
+            regFile.WriteLine("""Type""=""Public""")
         ElseIf rbtnMembers.Checked = True Then
-            xmlTr.WriteLine("""Type""=""Members""")
-            xmlTr.WriteLine("""UserID Name""=""" & txtUserName.Text & """")
+            regFile.WriteLine("""Type""=""Members""")
+            regFile.WriteLine("""UserID Name""=""" & txtUserName.Text & """")
             ' Only the cookie names are saved. Both values are always written empty.
-            xmlTr.WriteLine("""UserID Value""=""""")
-            xmlTr.WriteLine("""Pass Name""=""" & txtPassName.Text & """")
-            xmlTr.WriteLine("""Pass Value""=""""")
+            regFile.WriteLine("""UserID Value""=""""")
+            regFile.WriteLine("""Pass Name""=""" & txtPassName.Text & """")
+            regFile.WriteLine("""Pass Value""=""""")
         End If
-        xmlTr.WriteLine("""DL""=""" & txtDl.Text & """")
-        xmlTr.WriteLine("""Definition""=""" & rtbRegex.Text.Replace("""", "\""") & """")
-        xmlTr.Close()
+        regFile.WriteLine("""DL""=""" & txtDl.Text & """")
+        regFile.WriteLine("""Definition""=""" & rtbRegex.Text.Replace("""", "\""") & """")
+        regFile.Close()
     End Sub
 #End Region
 
