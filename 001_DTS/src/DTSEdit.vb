@@ -47,13 +47,13 @@ Public Class DTSEdit
             ' example, "[Members] Foo" gives "Foo".
             Dim itemValue As String = "[" & regkeysub.GetValue("Type") & "] "
             itemValue = itemValue & regkeysub.GetValue("Name")
-            Dim sRead As String = regkeysub.GetValue("Checked")
+            Dim check As String = regkeysub.GetValue("Checked")
 
             ' A definition whose Checked value is missing, or is anything other than "True" or
             ' "False", is left out of the list.
-            If sRead = "True" Then
+            If check = "True" Then
                 lstAvailable.Items.Add(itemValue, True)
-            ElseIf sRead = "False" Then
+            ElseIf check = "False" Then
                 lstAvailable.Items.Add(itemValue, False)
             End If
             regkeysub.Close()
@@ -74,11 +74,10 @@ Public Class DTSEdit
     End Sub
 
     Private Sub lstAvailable_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstAvailable.SelectedIndexChanged
-        Dim registered As Boolean = True
         If Not (lstAvailable.SelectedItem = "") Then
             ' Asks for cookie values only when the selected item's text contains "Members" and
             ' that item is checked.
-            If Not (lstAvailable.SelectedItem.IndexOf("Members") = -1) And (lstAvailable.GetItemChecked(lstAvailable.SelectedIndex) = registered) Then
+            If Not (lstAvailable.SelectedItem.IndexOf("Members") = -1) And (lstAvailable.GetItemChecked(lstAvailable.SelectedIndex) = True) Then
                 'ini kalo member & diceklis buat pertama kali
                 'suruh isi login details pada website tsb
                 MessageBox.Show("The values you should enter next are NOT your regular username and password." & vbLf & vbLf & _
@@ -110,7 +109,7 @@ Public Class DTSEdit
             End If
             ' Stored as the strings "True" and "False" because Load compares against exactly
             ' these.
-            If lstAvailable.GetItemChecked(lstAvailable.SelectedIndex) = registered Then
+            If lstAvailable.GetItemChecked(lstAvailable.SelectedIndex) = True Then
                 'kalo nilai diceklis maka nilainya True
                 Dim regedit As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\Dynamic Torrent Searcher\\" & lstAvailable.SelectedItem.SubString(lstAvailable.SelectedItem.IndexOf("]") + 2), True)
                 regedit.SetValue("Checked", "True")
