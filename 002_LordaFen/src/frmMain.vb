@@ -50,25 +50,25 @@ Public Class frmMain
     End Sub
 
     Public Sub LoadWebsitesList()
-        Dim theWholeXMLdoc As String
+        Dim urls As String
         Try
-            Dim theNextLine, isURL As Boolean
+            Dim isName, isURL As Boolean
             Dim XMLreader As New XmlTextReader(WEBSITES_LIST_URL)
             ' With no resolver the reader fetches no external DTDs or entities.
             XMLreader.XmlResolver = Nothing
             Do While XMLreader.Read()
                 ' The flag was set on the previous node, the Name start tag, so this node is its
                 ' text. The check comes before the tag checks so the flag is used one read later.
-                If theNextLine = True Then
+                If isName = True Then
                     lstWebsites.Items.Add(XMLreader.Value, True)
-                    theNextLine = False
+                    isName = False
                 End If
                 If isURL Then
-                    theWholeXMLdoc &= "||" & XMLreader.Value
+                    urls &= "||" & XMLreader.Value
                     isURL = False
                 End If
                 If XMLreader.Name = "Name" And XMLreader.IsStartElement = True Then
-                    theNextLine = True
+                    isName = True
                 End If
                 If XMLreader.Name = "URL" And XMLreader.IsStartElement = True Then
                     isURL = True
@@ -78,8 +78,8 @@ Public Class frmMain
             ' Each URL was added after a "||" separator, so the first two characters are dropped
             ' before splitting; "||a||b" gives "a" and "b". With no URL elements the string is
             ' still Nothing and this throws into the Catch below.
-            theWholeXMLdoc = theWholeXMLdoc.Substring(2)
-            WEBSITES_URL = Regex.Split(theWholeXMLdoc, "[|]{2,2}")
+            urls = urls.Substring(2)
+            WEBSITES_URL = Regex.Split(urls, "[|]{2,2}")
         Catch ex As Exception
             ' Sites added before the failure stay in the list.
             lstLog.Items.Insert(0, "Failed to download websites list")
@@ -107,10 +107,9 @@ Public Class frmMain
     End Sub
 
     Public Sub SearchTheWebsites()
-        Dim i, h As Integer
-        h = 0
-        Dim feed, lastname As String
-        For i = h To lstWebsites.Items.Count - 1
+        Dim i As Integer
+        Dim feed, column As String
+        For i = 0 To lstWebsites.Items.Count - 1
             If lstWebsites.GetItemChecked(i) Then
                 Try
                     AddLog("Searching on " & lstWebsites.Items(i))
@@ -127,30 +126,30 @@ Public Class frmMain
                         ' field's start tag fills the field chosen on the previous read. A field
                         ' before any Torrent element has no row to fill and throws, which is
                         ' logged as "Failed".
-                        If lastname <> "" Then
-                            SetField(lastname, XMLreader.Value)
-                            lastname = ""
+                        If column <> "" Then
+                            SetField(column, XMLreader.Value)
+                            column = ""
                         End If
                         If XMLreader.Name = "Name" And XMLreader.IsStartElement = True Then
-                            lastname = "0"
+                            column = "0"
                         End If
                         If XMLreader.Name = "Size" And XMLreader.IsStartElement = True Then
-                            lastname = "1"
+                            column = "1"
                         End If
                         If XMLreader.Name = "Seeders" And XMLreader.IsStartElement = True Then
-                            lastname = "2"
+                            column = "2"
                         End If
                         If XMLreader.Name = "Leechers" And XMLreader.IsStartElement = True Then
-                            lastname = "3"
+                            column = "3"
                         End If
                         If XMLreader.Name = "Category" And XMLreader.IsStartElement = True Then
-                            lastname = "4"
+                            column = "4"
                         End If
                         If XMLreader.Name = "Website" And XMLreader.IsStartElement = True Then
-                            lastname = "5"
+                            column = "5"
                         End If
                         If XMLreader.Name = "URL" And XMLreader.IsStartElement = True Then
-                            lastname = "6"
+                            column = "6"
                         End If
                     Loop
                     XMLreader.Close()
@@ -184,13 +183,13 @@ Public Class frmMain
         lstResults.Items(lstResults.Items.Count - 1).SubItems.Add("")
     End Sub
 
-    Private Sub SetField(ByVal lastname As String, ByVal value As String)
+    Private Sub SetField(ByVal column As String, ByVal value As String)
         ' Invoke passes an exception back, so a field with no row is still logged as "Failed".
-        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String, String)(AddressOf SetField), lastname, value) : Exit Sub
-        If lastname = "0" Then
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String, String)(AddressOf SetField), column, value) : Exit Sub
+        If column = "0" Then
             lstResults.Items(lstResults.Items.Count - 1).Text = value.Replace("%26", "&")
         Else
-            lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(lastname)).Text = value.Replace("%26", "&")
+            lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(column)).Text = value.Replace("%26", "&")
         End If
     End Sub
 
