@@ -21,7 +21,7 @@ Public Class DTSTests
         main.Dispose()
     End Sub
 
-    ''' <summary>Gives the Members sample site's account cookies and ticks it, as D6 does.</summary>
+    ''' <summary>Gives the Members sample site's account cookies and ticks it, as Edit does.</summary>
     Private Sub LogInToMembers()
         WriteValue("Members Example", "Checked", "True")
         WriteValue("Members Example", "UserID Value", "4021")
@@ -39,7 +39,7 @@ Public Class DTSTests
     End Function
 
     <Fact>
-    Public Sub D1_StartCreatesTheKeyListsTheCheckedDefinitionsAndPaints()
+    Public Sub StartCreatesTheKeyListsTheCheckedDefinitionsAndPaints()
         ResetRegistry(False)
         Using first As New DTSMain
             first.Show()
@@ -58,7 +58,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D2_SearchFillsRowsFromAPublicAndAMembersSiteAndChecksForUpdatesOnce()
+    Public Sub SearchFillsRowsFromAPublicAndAMembersSiteAndChecksForUpdatesOnce()
         LogInToMembers()
         main.Show()
         Dim dialogs As List(Of String) = Search("sintel", "No")
@@ -89,7 +89,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D2_AMembersSiteWithoutCookiesASiteThatFailsAndAnUnreadableSeedGiveNoRows()
+    Public Sub AMembersSiteWithoutCookiesASiteThatFailsAndAnUnreadableSeedGiveNoRows()
         WriteValue("Torrents Example", "Checked", "False")
         WriteValue("Members Example", "Checked", "True")
         For Each site As String In {"Gone", "Swapped"}
@@ -115,7 +115,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D3_AColumnClickSortsAndEachClickFlipsTheOrder()
+    Public Sub AColumnClickSortsAndEachClickFlipsTheOrder()
         main.Show()
         main.AddResult("b", "700 MB", "5", "20", "x", "w", "d")
         main.AddResult("a", "1434 MB", "40", "3", "x", "w", "d")
@@ -136,7 +136,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D4_ADoubleClickSavesTheTorrentWithTheMembersCookies()
+    Public Sub ADoubleClickSavesTheTorrentWithTheMembersCookies()
         LogInToMembers()
         main.Show()
         main.AddResult("Sintel Making Of", "800 MB", "9", "0", "Movies", "Members Example", "http://members.example/get/202")
@@ -157,7 +157,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D5_RefreshRereadsTheWebsiteList()
+    Public Sub RefreshRereadsTheWebsiteList()
         main.Show()
         WriteValue("Members Example", "Checked", "True")
         WriteValue("Torrents Example", "Checked", "False")
@@ -166,7 +166,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D6_TickingWritesCheckedAndAMembersSiteAsksForItsCookies()
+    Public Sub TickingWritesCheckedAndAMembersSiteAsksForItsCookies()
         Using edit As New DTSEdit
             edit.Show()
             Dim items As String() = edit.lstAvailable.Items.Cast(Of String)().ToArray()
@@ -189,7 +189,7 @@ Public Class DTSTests
     End Sub
 
     <Fact>
-    Public Sub D8_TheWizardWritesTheRegFileAndUploadsIt()
+    Public Sub TheWizardWritesTheRegFileAndUploadsIt()
         Dim edit As New DTSEdit
         edit.Show()
         edit.btnNew.PerformClick()

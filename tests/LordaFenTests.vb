@@ -22,7 +22,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L1_TheWebsiteListComesFromTheBackEndAllTicked()
+    Public Sub TheWebsiteListComesFromTheBackEndAllTicked()
         main.Show()
         Assert.Equal({"Torrents Example", "Members Example"}, main.lstWebsites.Items.Cast(Of String)())
         Assert.Equal(2, main.lstWebsites.CheckedItems.Count)
@@ -30,7 +30,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L1_WithNoServerTheLogSaysSo()
+    Public Sub WithNoServerTheLogSaysSo()
         Dim closed As New Sockets.TcpListener(IPAddress.Loopback, 0)
         closed.Start()
         WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", CType(closed.LocalEndpoint, IPEndPoint).Port)
@@ -41,7 +41,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L2_ASearchFillsRowsFromEachTickedSite()
+    Public Sub ASearchFillsRowsFromEachTickedSite()
         main.Show()
         Search("dream")
         Assert.Equal({"Elephants Dream & Friends|450 MB|12|2|Movies|Torrents Example|http://torrents.example/get/106",
@@ -57,7 +57,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L2_AnEmptyQueryOrNoTickedSiteDoesNothing()
+    Public Sub AnEmptyQueryOrNoTickedSiteDoesNothing()
         main.Show()
         main.txtQuery.Text = ""
         main.btnSearch.PerformClick()
@@ -72,7 +72,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L3_AColumnClickSortsAndEachClickFlipsTheOrder()
+    Public Sub AColumnClickSortsAndEachClickFlipsTheOrder()
         main.Show()
         Search("e")
         ' A row whose counts and size are no numbers sorts as 0.
@@ -87,7 +87,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L4_ADoubleClickOnALinkThatIsNotHttpLogsIt()
+    Public Sub ADoubleClickOnALinkThatIsNotHttpLogsIt()
         main.Show()
         main.lstResults.Items.Add(New ListViewItem({"Local file", "1 MB", "1", "1", "c", "w", "file:///etc/passwd"}))
         main.lstResults.Items.Add(New ListViewItem({"No link", "1 MB", "1", "1", "c", "w", "get/1"}))
@@ -99,7 +99,7 @@ Public Class LordaFenTests
     End Sub
 
     <Fact>
-    Public Sub L5_ResizingSetsTheColumnWidthsFromTheListWidth()
+    Public Sub ResizingSetsTheColumnWidthsFromTheListWidth()
         main.Show()
         main.WindowState = FormWindowState.Normal
         main.Size = New Drawing.Size(1000, 600)
