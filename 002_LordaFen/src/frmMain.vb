@@ -186,11 +186,8 @@ Public Class frmMain
     Private Sub SetField(ByVal column As String, ByVal value As String)
         ' Invoke passes an exception back, so a field with no row is still logged as "Failed".
         If InvokeRequired AndAlso IsHandleCreated Then Invoke(New Action(Of String, String)(AddressOf SetField), column, value) : Exit Sub
-        If column = "0" Then
-            lstResults.Items(lstResults.Items.Count - 1).Text = value.Replace("%26", "&")
-        Else
-            lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(column)).Text = value.Replace("%26", "&")
-        End If
+        ' Sub-item 0 is the row's own text, the name.
+        lstResults.Items(lstResults.Items.Count - 1).SubItems(CInt(column)).Text = value.Replace("%26", "&")
     End Sub
 
     Private Sub EndSearch()
